@@ -1,0 +1,17 @@
+Option Explicit On
+Imports System.Net.Mail
+Imports Renci.SshNet
+Imports yubinkensaku
+
+Public Class OptionsLauncher
+
+    ''' <summary>
+    ''' ダイアログを表示する
+    ''' </summary>
+    Public Shared Sub ShowOptionsDialog()
+
+        Dim dr As DialogResult = OptionsDialog.Instance.ShowDialog()
+
+    End Sub
+
+End Class
