@@ -1,0 +1,15 @@
+Public Class SessionCloser
+
+    Dim setting As AppConfig = AppConfig.GetInstance()
+
+    ''' <summary>
+    ''' DataLoaderが開いたSFTPセッションを閉じる
+    ''' </summary>
+    Public Sub CL_Click()
+        If setting.Sftp_isactiv Then
+            setting.sftpClient.Disconnect()
+            setting.Sftp_isactiv = False
+        End If
+    End Sub
+
+End Class
