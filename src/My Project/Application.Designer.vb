@@ -2,9 +2,6 @@
 ' The Visual Basic application framework: Form1 is the main form.
 '------------------------------------------------------------------------------
 
-Option Strict On
-Option Explicit On
-
 Namespace My
 
     Partial Friend Class MyApplication

@@ -2,9 +2,6 @@
 ' My.Settings: the user's entries (user scope) and the servers and folders (application scope).
 '------------------------------------------------------------------------------
 
-Option Strict On
-Option Explicit On
-
 Namespace My
 
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
