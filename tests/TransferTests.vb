@@ -18,6 +18,10 @@ Public Class TransferTests
         Return "/home/" & Ui.Settings.QubeUserName & "/" & name
     End Function
 
+    Private Function TodaysLog() As String
+        Return setting.Log_OutputDir_Path & "_" & Format(Now, "yyyyMMdd") & ".txt"
+    End Function
+
     Private Function Upload(file As String, uri As String, type As String, syurui As String) As Hashtable
         setting.ReadDirType = type
         setting.Upload_result = Nothing
@@ -38,7 +42,7 @@ Public Class TransferTests
 
     <Fact>
     Public Sub FtpUploadFailureIsLoggedAndShown()
-        Dim log As String = setting.Log_OutputDir_Path & "_" & Format(Now, "yyyyMMdd") & ".txt"
+        Dim log As String = TodaysLog()
         Dim logged As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log, Encoding.Default).Length, 0)
         Dim ui As Ui = Ui.Run(Nothing,
             Sub() Upload(LocalFile("lost.dat"), Ui.Settings.Server_Adress & "/no-such-folder/lost.dat", setting.c_OUTType_Key, "BINARY"))
@@ -50,7 +54,7 @@ Public Class TransferTests
 
     <Fact>
     Public Sub LoggerAppendsTimedLinesToTheDaysFile()
-        Dim log As String = setting.Log_OutputDir_Path & "_" & Format(Now, "yyyyMMdd") & ".txt"
+        Dim log As String = TodaysLog()
         Dim logger As New Logger
         logger.WriteLog("first")
         logger.WriteLog("second")
