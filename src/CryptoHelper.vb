@@ -94,29 +94,23 @@ ByVal password As String) As String
         GetKeyFromPassword(strPassword, myRijndael.KeySize, key, myRijndael.BlockSize, iv)
         myRijndael.Key = key
         myRijndael.IV = iv
-        '書き込むファイルストリームを開く
-        Dim fout As New FileStream(OutputFile, FileMode.Create, FileAccess.Write)
-        Dim encryptor As ICryptoTransform = myRijndael.CreateEncryptor()
-        '書き込み用のCryptoStreamを作成する
-        Dim cout As New CryptoStream(fout, encryptor, CryptoStreamMode.Write)
-        '暗号化されるファイルストリームを開く
-        Dim fin As New FileStream(InputFile, FileMode.Open, FileAccess.Read)
+        '書き込むファイルストリーム、書き込み用のCryptoStream、暗号化されるファイルストリームを開く（Usingの終わりで閉じる）
+        Using fout As New FileStream(OutputFile, FileMode.Create, FileAccess.Write),
+            encryptor As ICryptoTransform = myRijndael.CreateEncryptor(),
+            cout As New CryptoStream(fout, encryptor, CryptoStreamMode.Write),
+            fin As New FileStream(InputFile, FileMode.Open, FileAccess.Read)
 
-        '読み込みと書き込みを繰り返す
-        Dim data(1023) As Byte
-        Dim readSize As Integer
-        While (True)
-            readSize = fin.Read(data, 0, data.Length)
-            If readSize = 0 Then
-                Exit While
-            End If
-            cout.Write(data, 0, readSize)
-        End While
-
-        fin.Close()
-        cout.Close()
-        encryptor.Dispose()
-        fout.Close()
+            '読み込みと書き込みを繰り返す
+            Dim data(1023) As Byte
+            Dim readSize As Integer
+            While (True)
+                readSize = fin.Read(data, 0, data.Length)
+                If readSize = 0 Then
+                    Exit While
+                End If
+                cout.Write(data, 0, readSize)
+            End While
+        End Using
 
     End Sub
 
@@ -132,29 +126,22 @@ ByVal password As String) As String
         GetKeyFromPassword(strPassword, myRijndael.KeySize, key, myRijndael.BlockSize, iv)
         myRijndael.Key = key
         myRijndael.IV = iv
-        '読み込むファイルストリームを開く
-        Dim fin As New FileStream(InputFile, FileMode.Open, FileAccess.Read)
+        '読み込むファイルストリーム、読み込み用のCryptoStream、書き込むファイルストリームを開く（Usingの終わりで閉じる）
+        Using fin As New FileStream(InputFile, FileMode.Open, FileAccess.Read),
+            decryptor As ICryptoTransform = myRijndael.CreateDecryptor(),
+            cin As New CryptoStream(fin, decryptor, CryptoStreamMode.Read),
+            fout As New FileStream(OutputFile, FileMode.Create, FileAccess.Write)
 
-        Dim decryptor As ICryptoTransform = myRijndael.CreateDecryptor()
-        '読み込み用のCryptoStreamを作成する
-        Dim cin As New CryptoStream(fin, decryptor, CryptoStreamMode.Read)
-        '書き込むファイルストリームを開く
-        Dim fout As New FileStream(OutputFile, FileMode.Create, FileAccess.Write)
-
-        '読み込みと書き込みを繰り返す
-        Dim data(1023) As Byte
-        Dim readSize As Integer
-        While (True)
-            readSize = cin.Read(data, 0, data.Length)
-            If readSize = 0 Then
-                Exit While
-            End If
-            fout.Write(data, 0, readSize)
-        End While
-
-        fout.Close()
-        cin.Close()
-        decryptor.Dispose()
-        fin.Close()
+            '読み込みと書き込みを繰り返す
+            Dim data(1023) As Byte
+            Dim readSize As Integer
+            While (True)
+                readSize = cin.Read(data, 0, data.Length)
+                If readSize = 0 Then
+                    Exit While
+                End If
+                fout.Write(data, 0, readSize)
+            End While
+        End Using
     End Sub
 End Class

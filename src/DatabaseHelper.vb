@@ -15,10 +15,13 @@ Public Class DatabaseHelper
 
         Dim cmd As New SqlCeCommand(StringDecoder.Decode("") & Query & StringDecoder.Decode(""), cn)
         cn.Open()
-        cmd.ExecuteNonQuery()
-        cn.Close()
-        'デリゲートのメモリを開放する
-        cmd.Dispose()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+            'デリゲートのメモリを開放する
+            cmd.Dispose()
+        End Try
         Return True
     End Function
 
@@ -32,10 +35,13 @@ Public Class DatabaseHelper
 
         Dim cmd As New SqlCeCommand(StringDecoder.Decode("") & Format(Now, StringDecoder.Decode("")) & StringDecoder.Decode("") & Query & StringDecoder.Decode(""), cn)
         cn.Open()
-        cmd.ExecuteNonQuery()
-        cn.Close()
-        'デリゲートのメモリを開放する
-        cmd.Dispose()
+        Try
+            cmd.ExecuteNonQuery()
+        Finally
+            cn.Close()
+            'デリゲートのメモリを開放する
+            cmd.Dispose()
+        End Try
         Return True
     End Function
 

@@ -11,7 +11,7 @@ Public Class FtpDownloader
     Private cLast_Hantei As Boolean
     Private cFile_Syurui As String
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' ダウンロードするファイルのURIを設定する
@@ -152,27 +152,24 @@ Public Class FtpDownloader
             ftpRequest_x.UsePassive = True
             ftpRequest_x.Timeout = 3600000   ' 3600000ms(=60分) の間通信がなかった場合タイムアウトする
 
-            Dim ftpResponse As FtpWebResponse = CType(ftpRequest_x.GetResponse(), FtpWebResponse)
-            Dim resStream As Stream = ftpResponse.GetResponseStream()
-
-            Dim fileStream As New FileStream(f, FileMode.Create, FileAccess.Write)
-            Dim fileContents() As Byte = New Byte(CInt(fileStream.Length)) {}
-            Dim readSize As Integer
-            Do
-                readSize = resStream.Read(fileContents, 0, fileContents.Length)
-                If readSize = 0 Then
-                    Exit Do
-                Else
-                    fileStream.Write(fileContents, 0, readSize)
-                End If
-            Loop
-
-            fileStream.Close()
-            resStream.Close()
-            ftpResponse.Close()
+            Using ftpResponse As FtpWebResponse = CType(ftpRequest_x.GetResponse(), FtpWebResponse),
+                resStream As Stream = ftpResponse.GetResponseStream(),
+                fileStream As New FileStream(f, FileMode.Create, FileAccess.Write)
+                Dim fileContents() As Byte = New Byte(CInt(fileStream.Length)) {}
+                Dim readSize As Integer
+                Do
+                    readSize = resStream.Read(fileContents, 0, fileContents.Length)
+                    If readSize = 0 Then
+                        Exit Do
+                    Else
+                        fileStream.Write(fileContents, 0, readSize)
+                    End If
+                Loop
+            End Using
 
         Catch ex As Exception
-
+            ' 取得できなかったファイルはサーバーから消さない
+            Throw
         End Try
 
         '------------------------------------

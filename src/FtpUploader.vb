@@ -105,25 +105,22 @@ Public Class FtpUploader
                     ftpRequest.UsePassive = True                             ' パッシブモードを使用するかどうかを指定
                     ftpRequest.Timeout = 3600000                             ' 3600000ms(=60分) の間通信がなかった場合タイムアウトする
 
-                    ' アップするファイルのストリームを取得
-                    Dim requestStream As Stream = ftpRequest.GetRequestStream()
-                    Dim fileStream As New FileStream(Me.cUpLordFileName, FileMode.Open, FileAccess.Read)
+                    ' アップするファイルのストリームを取得（Usingの終わりで破棄）
+                    Using requestStream As Stream = ftpRequest.GetRequestStream(),
+                        fileStream As New FileStream(Me.cUpLordFileName, FileMode.Open, FileAccess.Read)
 
-                    ' アップするファイルの内容をFTPサーバに書き込み
-                    Dim fileContents() As Byte = New Byte(CInt(fileStream.Length)) {}
-                    Dim readSize As Integer
-                    Do
-                        readSize = fileStream.Read(fileContents, 0, fileContents.Length)
-                        If readSize = 0 Then
-                            Exit Do
-                        Else
-                            Call requestStream.Write(fileContents, 0, readSize)
-                        End If
-                    Loop
-
-                    ' 使ったリソースを破棄
-                    fileStream.Close()
-                    requestStream.Close()
+                        ' アップするファイルの内容をFTPサーバに書き込み
+                        Dim fileContents() As Byte = New Byte(CInt(fileStream.Length)) {}
+                        Dim readSize As Integer
+                        Do
+                            readSize = fileStream.Read(fileContents, 0, fileContents.Length)
+                            If readSize = 0 Then
+                                Exit Do
+                            Else
+                                Call requestStream.Write(fileContents, 0, readSize)
+                            End If
+                        Loop
+                    End Using
 
                     Dim ftpResponse As FtpWebResponse
                     ftpResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
@@ -157,7 +154,7 @@ Public Class FtpUploader
                     If fileSize = uploadSize Then
                         Js_Result = True
                     End If
-                    If i > 5 Then
+                    If i > 5 AndAlso Not Js_Result Then
                         FtpUpload(c_HenkanControl.Result_Status_Key) = Me.c_HenkanControl.RCD_NG
                         FtpUpload(c_HenkanControl.Result_Message_Key) = ""
                         FtpUpload("FtpServer") = ""
@@ -169,6 +166,7 @@ Public Class FtpUploader
             Catch ex As Exception
                 Log.WriteLog(Me.GetType().ToString() & System.Reflection.MethodBase.GetCurrentMethod().Name & ex.ToString)
                 System.Windows.Forms.MessageBox.Show("ＦＴＰのファイル送信中にエラーが発生しました。")
+                FtpUpload(c_HenkanControl.Result_Status_Key) = Me.c_HenkanControl.RCD_NG
             End Try
         ElseIf Me.c_HenkanControl.ReadDirType = c_HenkanControl.c_INType_Key Then
             Dim FtpupRusult As Hashtable = New Hashtable

@@ -41,12 +41,14 @@ Public Class TransferTests
     End Sub
 
     <Fact>
-    Public Sub FtpUploadFailureIsLoggedAndShown()
+    Public Sub FtpUploadFailureIsLoggedShownAndAnsweredNg()
         Dim log As String = TodaysLog()
         Dim logged As Integer = If(IO.File.Exists(log), IO.File.ReadAllLines(log, Encoding.Default).Length, 0)
+        Dim result As Hashtable = Nothing
         Dim ui As Ui = Ui.Run(Nothing,
-            Sub() Upload(LocalFile("lost.dat"), Ui.Settings.Server_Adress & "/no-such-folder/lost.dat", setting.c_OUTType_Key, "BINARY"))
+            Sub() result = Upload(LocalFile("lost.dat"), Ui.Settings.Server_Adress & "/no-such-folder/lost.dat", setting.c_OUTType_Key, "BINARY"))
         Assert.Equal({"ＦＴＰのファイル送信中にエラーが発生しました。"}, ui.Messages)
+        Assert.Equal(setting.RCD_NG, result(setting.Result_Status_Key))
         Assert.Null(setting.Upload_result)
         Dim line As String = Assert.Single(IO.File.ReadAllLines(log, Encoding.Default).Skip(logged).Where(Function(l) l.Contains("App.FtpUploaderUpload")))
         Assert.Contains("WebException", line)
@@ -80,12 +82,17 @@ Public Class TransferTests
     End Sub
 
     <Fact>
-    Public Sub FtpDownloadFetchesTheFileAndDeletesItOnTheServer()
+    Public Sub FtpDownloadDeletesTheFileOnTheServerOnlyOnceSaved()
         Dim name As String = "down.dat"
         IO.File.WriteAllBytes(OnFtpServer(name), Content)
+        Dim downloader As New FtpDownloader With {.DownloadFileUri = Ui.Settings.Server_Adress & "/" & name, .Last_Hantei = True}
+        downloader.DownloadFilePath = Path.Combine(Path.GetTempPath(), "App.Tests", "no-such-folder", name)
+        Assert.ThrowsAny(Of IOException)(Sub() downloader.DownloadFile())
+        Assert.Equal(Content, IO.File.ReadAllBytes(OnFtpServer(name)))
+
         Dim local As String = Path.Combine(Path.GetTempPath(), "App.Tests", name)
         IO.File.Delete(local)
-        Dim downloader As New FtpDownloader With {.DownloadFileUri = Ui.Settings.Server_Adress & "/" & name, .DownloadFilePath = local, .Last_Hantei = True}
+        downloader.DownloadFilePath = local
         downloader.DownloadFile()
         Assert.Equal(Content, IO.File.ReadAllBytes(local))
         Assert.False(IO.File.Exists(OnFtpServer(name)))
