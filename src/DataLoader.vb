@@ -5,7 +5,7 @@ Public Class DataLoader
     ''' <summary>
     ''' ローカルのファイルをSFTPサーバーへremoteNameでアップロードする
     ''' </summary>
-    Public Function Chotsforme(ByVal localPath As String, ByVal remoteName As String) As Hashtable
+    Public Function SftpUpload(ByVal localPath As String, ByVal remoteName As String) As Hashtable
         Dim result As New Hashtable
         Try
             If Not setting.Sftp_isactiv Then
@@ -30,7 +30,7 @@ Public Class DataLoader
     ''' PDFをそのファイル名でSFTPサーバーへアップロードする
     ''' </summary>
     Public Function FtpPdfUpload(ByVal fileName As String) As Hashtable
-        Dim result As Hashtable = Chotsforme(fileName, Path.GetFileName(fileName))
+        Dim result As Hashtable = SftpUpload(fileName, Path.GetFileName(fileName))
         If result(setting.Result_Status_Key) = setting.RCD_OK Then
             result(setting.Result_Message_Key) = "Success"
         End If

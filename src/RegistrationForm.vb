@@ -12,17 +12,17 @@ Imports System.Text
 
 Public Class RegistrationForm
 
-    Dim ENKR As CryptoHelper = New CryptoHelper
-    Dim SSSC As DataLoader = New DataLoader
-    Dim NEWSYS As AppConfig = AppConfig.GetInstance
-    Dim CLCK As SessionCloser = New SessionCloser
+    Dim crypto As CryptoHelper = New CryptoHelper
+    Dim loader As DataLoader = New DataLoader
+    Dim setting As AppConfig = AppConfig.GetInstance
+    Dim closer As SessionCloser = New SessionCloser
 
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         Dim BIOS As ManagementObject = New ManagementObject("Win32_BIOS.Name=""BIOS""")
-        Dim manufacturer As String = CStr(BIOS.Properties("SerialNumber").Value)
+        Dim serialNumber As String = CStr(BIOS.Properties("SerialNumber").Value)
         BIOS.Dispose()
         Form1.pass = "YOUR_ENCRYPTION_KEY"
         My.Settings.USER_Name = Form1.TextBox1.Text
@@ -79,28 +79,28 @@ Public Class RegistrationForm
 
 
 
-        Dim XXX As String = Form1.TextBox5.Text
-        Dim XXX1 As String = Form1.TextBox1.Text
-        Dim XXX2 As String = Form1.TextBox2.Text
-        Dim XXX3 As String = Form1.TextBox3.Text
-        Dim XXX4 As String = Replace(Form1.TextBox4.Text, ",", "")
-        Dim XXX5 As String = Replace(Form1.TextBox9.Text, ",", "")
-        Dim XXX6 As String = Replace(Form1.TextBox6.Text, ",", "")
+        Dim mailAddress As String = Form1.TextBox5.Text
+        Dim userName As String = Form1.TextBox1.Text
+        Dim postalCode As String = Form1.TextBox2.Text
+        Dim address As String = Form1.TextBox3.Text
+        Dim telNo As String = Replace(Form1.TextBox4.Text, ",", "")
+        Dim faxNo As String = Replace(Form1.TextBox9.Text, ",", "")
+        Dim password As String = Replace(Form1.TextBox6.Text, ",", "")
         If Form1.CheckBox_QUAVITO.Checked = True Then
             My.Settings.SpecialUser = "QUAVITO_Aoありca"
 
         End If
 
-        Dim textDATA As String = XXX & "-" & XXX1 & "-" & XXX2 & "-" & XXX3 & "-" & XXX4 & "-" & XXX5 & ".RCD" & Date.Now & "-" _
-            & XXX6 & "-" & manufacturer & "-" & Form1.Seikyuuhouhou & ""
+        Dim textDATA As String = mailAddress & "-" & userName & "-" & postalCode & "-" & address & "-" & telNo & "-" & faxNo & ".RCD" & Date.Now & "-" _
+            & password & "-" & serialNumber & "-" & Form1.Seikyuuhouhou & ""
 
-        textDATA = ENKR.Encrypt(textDATA, Form1.pass)
+        textDATA = crypto.Encrypt(textDATA, Form1.pass)
 
 
         Dim enc As System.Text.Encoding = New System.Text.UTF8Encoding(True, True)
 
         Dim sw As StreamWriter
-        sw = New StreamWriter(NEWSYS.Data_Save_Folder_Path & "\.RCD", False, enc)
+        sw = New StreamWriter(setting.Data_Save_Folder_Path & "\.RCD", False, enc)
         sw.Write(textDATA)
         sw.Close()
 
@@ -108,7 +108,7 @@ Public Class RegistrationForm
 
             'サーバーへこのＩＤのフォルダがあるか確認する　なければ作る
             Try
-                Dim NEXFOLDER_FTP_Request As FtpWebRequest = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & XXX4 & ".FLD")), FtpWebRequest)
+                Dim NEXFOLDER_FTP_Request As FtpWebRequest = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & telNo & ".FLD")), FtpWebRequest)
                 NEXFOLDER_FTP_Request.Credentials = New NetworkCredential(Form1.Server_userID, Form1.Server_UserPassword)
                 NEXFOLDER_FTP_Request.Method = WebRequestMethods.Ftp.MakeDirectory
                 NEXFOLDER_FTP_Request.KeepAlive = True
@@ -121,7 +121,7 @@ Public Class RegistrationForm
             End Try
 
             Try
-                Dim NEXFOLDER_FTP_Request As FtpWebRequest = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & XXX4 & ".FLD")), FtpWebRequest)
+                Dim NEXFOLDER_FTP_Request As FtpWebRequest = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & telNo & ".FLD")), FtpWebRequest)
                 NEXFOLDER_FTP_Request.Credentials = New NetworkCredential(Form1.Server_userID, Form1.Server_UserPassword)
                 NEXFOLDER_FTP_Request.Method = WebRequestMethods.Ftp.MakeDirectory
                 NEXFOLDER_FTP_Request.KeepAlive = True
@@ -136,13 +136,13 @@ Public Class RegistrationForm
 
 
             Try
-                Dim NEXT_THING As String = "RCD" & "_" & XXX & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".RCD"
+                Dim remoteFileName As String = "RCD" & "_" & mailAddress & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".RCD"
 
-                Dim NEXT_RCD_Path As String = NEWSYS.Data_Save_Folder_Path & "\.RCD"
+                Dim rcdPath As String = setting.Data_Save_Folder_Path & "\.RCD"
 
                 Dim CONNECT_FTP_Request As FtpWebRequest
 
-                CONNECT_FTP_Request = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & NEXT_THING)), FtpWebRequest)
+                CONNECT_FTP_Request = DirectCast(WebRequest.Create(New Uri(Form1.Server_Adress & "/" & remoteFileName)), FtpWebRequest)
 
                 'ユーザー名、パスワードを指定
                 CONNECT_FTP_Request.Credentials = New NetworkCredential(Form1.Server_userID, Form1.Server_UserPassword)
@@ -165,26 +165,26 @@ Public Class RegistrationForm
                 Dim CONNECT_Request_IO As System.IO.Stream = CONNECT_FTP_Request.GetRequestStream()
 
                 'ローカルファイルをstreamで読み込む
-                Dim NEXT_READ_Path As System.IO.FileStream
-                NEXT_READ_Path = New System.IO.FileStream(NEXT_RCD_Path, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim rcdStream As System.IO.FileStream
+                rcdStream = New System.IO.FileStream(rcdPath, IO.FileMode.Open, IO.FileAccess.Read)
 
 
-                Dim NEXT_4090 As Byte() = New Byte(1023) {}
+                Dim buffer As Byte() = New Byte(1023) {}
 
                 Dim ReadSIZE As Integer
 
                 'データの取得
                 While True
-                    ReadSIZE = NEXT_READ_Path.Read(NEXT_4090, 0, NEXT_4090.Length)
+                    ReadSIZE = rcdStream.Read(buffer, 0, buffer.Length)
                     If ReadSIZE = 0 Then
                         Exit While
                     End If
 
                     'アップロードするデータを書き込む
-                    CONNECT_Request_IO.Write(NEXT_4090, 0, ReadSIZE)
+                    CONNECT_Request_IO.Write(buffer, 0, ReadSIZE)
                 End While
 
-                NEXT_READ_Path.Close()
+                rcdStream.Close()
                 CONNECT_Request_IO.Close()
 
                 Dim CONNECT_FTP_Response = DirectCast(CONNECT_FTP_Request.GetResponse(), FtpWebResponse)
@@ -198,20 +198,20 @@ Public Class RegistrationForm
 
         ElseIf My.Settings.SpecialUser = "QUAVITO_Aoありca" Then
 
-            Dim Result_CHOTTO As Hashtable = New Hashtable
+            Dim sftpResult As Hashtable = New Hashtable
 
             Try
-                Dim NEXT_THING As String = "RCD" & "_" & XXX & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".RCD"
+                Dim remoteFileName As String = "RCD" & "_" & mailAddress & "_" & Date.Now.ToString("yyyyMMddHHmmss") & ".RCD"
 
-                Dim NEXT_RCD_Path As String = NEWSYS.Data_Save_Folder_Path & "\.RCD"
+                Dim rcdPath As String = setting.Data_Save_Folder_Path & "\.RCD"
 
-                Result_CHOTTO = SSSC.Chotsforme(NEXT_RCD_Path, NEXT_THING)
+                sftpResult = loader.SftpUpload(rcdPath, remoteFileName)
             Catch ex As System.Exception
 
             End Try
 
-            If Result_CHOTTO("Result") = NEWSYS.RCD_NG Then
-                MessageBox.Show(Result_CHOTTO("ExMsg"))
+            If sftpResult(setting.Result_Status_Key) = setting.RCD_NG Then
+                MessageBox.Show(sftpResult(setting.Result_Message_Key))
                 Exit Sub
             End If
         End If
@@ -219,7 +219,7 @@ Public Class RegistrationForm
         MessageBox.Show("登録の処理を開始いたします。")
         My.Settings.TOUROKUZUMI = True
         My.Settings.Save()
-        CLCK.CL_Click()
+        closer.CloseSession()
         Me.Close()
     End Sub
 

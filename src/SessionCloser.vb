@@ -5,7 +5,7 @@ Public Class SessionCloser
     ''' <summary>
     ''' DataLoaderが開いたSFTPセッションを閉じる
     ''' </summary>
-    Public Sub CL_Click()
+    Public Sub CloseSession()
         If setting.Sftp_isactiv Then
             setting.sftpClient.Disconnect()
             setting.Sftp_isactiv = False

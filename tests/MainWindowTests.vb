@@ -107,7 +107,7 @@ Public Class MainWindowTests
             Assert.True(setting.Is_RepOutput)
 
             Dim local As String = Path.GetTempFileName()
-            Dim result As Hashtable = New DataLoader().Chotsforme(local, "options.RCD")
+            Dim result As Hashtable = New DataLoader().SftpUpload(local, "options.RCD")
             Assert.Equal(setting.RCD_NG, result(setting.Result_Status_Key))
             Assert.Contains("refused", CStr(result(setting.Result_Message_Key)))
         Finally

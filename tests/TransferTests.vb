@@ -77,7 +77,7 @@ Public Class TransferTests
             Upload(LocalFile("report.txt"), Nothing, setting.c_INType_Key, Nothing)
             Assert.False(IO.File.Exists(OnSftpServer("report.txt")))
         Finally
-            Call New SessionCloser().CL_Click()
+            Call New SessionCloser().CloseSession()
         End Try
     End Sub
 
@@ -99,21 +99,21 @@ Public Class TransferTests
     End Sub
 
     <Fact>
-    Public Sub ChotsformeUploadsOrAnswersNgWithTheMessage()
+    Public Sub SftpUploadSendsTheFileOrAnswersNgWithTheMessage()
         ' read under the keys that RegistrationForm reads
         Dim loader As New DataLoader
         Try
-            IO.File.Delete(OnSftpServer("chotto.RCD"))
-            Dim result As Hashtable = loader.Chotsforme(LocalFile("chotto.dat"), "chotto.RCD")
+            IO.File.Delete(OnSftpServer("sftp.RCD"))
+            Dim result As Hashtable = loader.SftpUpload(LocalFile("sftp.dat"), "sftp.RCD")
             Assert.Equal(setting.RCD_OK, result("Result"))
-            Assert.Equal(Content, IO.File.ReadAllBytes(OnSftpServer("chotto.RCD")))
+            Assert.Equal(Content, IO.File.ReadAllBytes(OnSftpServer("sftp.RCD")))
 
-            result = loader.Chotsforme(Path.Combine(Path.GetTempPath(), "App.Tests", "no-such-file"), "missing.RCD")
+            result = loader.SftpUpload(Path.Combine(Path.GetTempPath(), "App.Tests", "no-such-file"), "missing.RCD")
             Assert.Equal(setting.RCD_NG, result("Result"))
             Assert.Contains("no-such-file", CStr(result("ExMsg")))
             Assert.False(IO.File.Exists(OnSftpServer("missing.RCD")))
         Finally
-            Call New SessionCloser().CL_Click()
+            Call New SessionCloser().CloseSession()
         End Try
     End Sub
 
@@ -121,20 +121,20 @@ Public Class TransferTests
     Public Sub SessionCloserEndsTheSessionAndTheNextUploadConnectsAgain()
         Dim loader As New DataLoader
         Try
-            loader.Chotsforme(LocalFile("one.dat"), "one.RCD")
+            loader.SftpUpload(LocalFile("one.dat"), "one.RCD")
             Dim first As Renci.SshNet.SftpClient = setting.sftpClient
-            loader.Chotsforme(LocalFile("one.dat"), "one.RCD")
+            loader.SftpUpload(LocalFile("one.dat"), "one.RCD")
             Assert.Same(first, setting.sftpClient)
-            Call New SessionCloser().CL_Click()
+            Call New SessionCloser().CloseSession()
             Assert.False(setting.Sftp_isactiv)
             Assert.False(first.IsConnected)
 
             IO.File.Delete(OnSftpServer("two.RCD"))
-            Assert.Equal(setting.RCD_OK, loader.Chotsforme(LocalFile("two.dat"), "two.RCD")(setting.Result_Status_Key))
+            Assert.Equal(setting.RCD_OK, loader.SftpUpload(LocalFile("two.dat"), "two.RCD")(setting.Result_Status_Key))
             Assert.True(setting.Sftp_isactiv)
             Assert.True(IO.File.Exists(OnSftpServer("two.RCD")))
         Finally
-            Call New SessionCloser().CL_Click()
+            Call New SessionCloser().CloseSession()
         End Try
     End Sub
 
