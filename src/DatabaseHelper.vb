@@ -49,21 +49,21 @@ Public Class DatabaseHelper
 
         Dim da As SqlCeDataAdapter
         Dim dt As DataTable
-        Dim dssds As New DataTable
+        Dim table As New DataTable
         Try
 
             da = New SqlCeDataAdapter(StringDecoder.Decode("") & Query & StringDecoder.Decode(""), cn)
             dt = New DataTable
             da.Fill(dt)
             da.Dispose()
-            dssds = dt
+            table = dt
             dt.Dispose()
         Catch ex As Exception
             Console.WriteLine(ex.ToString)
 
         End Try
 
-        Return dssds
+        Return table
     End Function
 
 #End Region

@@ -66,13 +66,13 @@ Public Class FtpDownloader
     ''' </summary>
     Public Sub DownloadFile()
 
-        Dim i As Integer                                                            ' ダウンロード時のファイルサイズを格納
+        Dim fileSize As Integer                                                     ' ダウンロード時のファイルサイズを格納
         Dim downloadSize As Integer                                                 ' ダウンロードしたファイルサイズを格納
         Dim SaizuHantei As Boolean = False  ' ダウンロード後のサイズにきたか
-        Dim sw As Byte = 0                                                          ' ダウンロードリトライ回数
+        Dim retryCount As Byte = 0                                                  ' ダウンロードリトライ回数
 
         Do Until SaizuHantei = True
-            sw = sw + 1
+            retryCount = retryCount + 1
             ' dowanroadするファイルのファイルサイズを取得
             Dim ftpRequestTo As FtpWebRequest
             ftpRequestTo = CType(WebRequest.Create(New Uri(Me.cDownloadFileUri)), FtpWebRequest)
@@ -87,13 +87,13 @@ Public Class FtpDownloader
             ftpRequestTo.UseBinary = True                                   ' タイプ：アスキー（False), バイナリー(True)
             ftpRequestTo.UsePassive = True                                  ' パッシブモードを使用するかどうかを指定
             Dim ftpResponseTo As FtpWebResponse = CType(ftpRequestTo.GetResponse(), FtpWebResponse)
-            i = CType(ftpResponseTo.ContentLength, Integer)
+            fileSize = CType(ftpResponseTo.ContentLength, Integer)
             ftpResponseTo.Close()
-            Console.WriteLine("dowanroadするファイルのサイズ：" & i)
+            Console.WriteLine("dowanroadするファイルのサイズ：" & fileSize)
 
             Sleep(100)
             ' サイズファイルが完成するまで待ち
-            If sw > 1 Then
+            If retryCount > 1 Then
                 Sleep(2000)
             End If
 
@@ -122,11 +122,11 @@ Public Class FtpDownloader
             Sleep(100)
             'サイズが変わっていなければループを抜ける
 
-            If i = downloadSize Then
+            If fileSize = downloadSize Then
                 SaizuHantei = True
             End If
 
-            If sw > 10 Then
+            If retryCount > 10 Then
                 Exit Do
             End If
 

@@ -11,8 +11,8 @@ Public Class FtpUploader
     Private cUpLordURI As String
     Private cLast_Hantei As Boolean
     Private cFile_Syurui As String
-    Dim c_HenkanControl As AppConfig = AppConfig.GetInstance()
-    Dim c_JudgeControl As DataLoader = New DataLoader
+    Dim setting As AppConfig = AppConfig.GetInstance()
+    Dim loader As DataLoader = New DataLoader
 
     ''' <summary>
     ''' アップロードするローカルのファイル名取得
@@ -71,11 +71,11 @@ Public Class FtpUploader
         Dim Log As Logger = New Logger
         Dim FtpUpload As Hashtable = New Hashtable
         Dim Js_Result As Boolean
-        FtpUpload(c_HenkanControl.Result_Status_Key) = Me.c_HenkanControl.RCD_OK
-        FtpUpload(c_HenkanControl.Result_Message_Key) = ""
+        FtpUpload(setting.Result_Status_Key) = Me.setting.RCD_OK
+        FtpUpload(setting.Result_Message_Key) = ""
         FtpUpload("FtpServer") = ""
         FtpUpload("Upload_Path") = ""
-        If Me.c_HenkanControl.ReadDirType = c_HenkanControl.c_OUTType_Key Then
+        If Me.setting.ReadDirType = setting.c_OUTType_Key Then
             Dim finfo As New FileInfo(Me.cUpLordFileName)
             Dim fileSize As Integer
             fileSize = finfo.Length
@@ -155,25 +155,25 @@ Public Class FtpUploader
                         Js_Result = True
                     End If
                     If i > 5 AndAlso Not Js_Result Then
-                        FtpUpload(c_HenkanControl.Result_Status_Key) = Me.c_HenkanControl.RCD_NG
-                        FtpUpload(c_HenkanControl.Result_Message_Key) = ""
+                        FtpUpload(setting.Result_Status_Key) = Me.setting.RCD_NG
+                        FtpUpload(setting.Result_Message_Key) = ""
                         FtpUpload("FtpServer") = ""
                         FtpUpload("Upload_Path") = ""
                         Return FtpUpload
                     End If
                 Loop
-                Me.c_HenkanControl.Upload_result = "Success"
+                Me.setting.Upload_result = "Success"
             Catch ex As Exception
                 Log.WriteLog(Me.GetType().ToString() & System.Reflection.MethodBase.GetCurrentMethod().Name & ex.ToString)
                 System.Windows.Forms.MessageBox.Show("ＦＴＰのファイル送信中にエラーが発生しました。")
-                FtpUpload(c_HenkanControl.Result_Status_Key) = Me.c_HenkanControl.RCD_NG
+                FtpUpload(setting.Result_Status_Key) = Me.setting.RCD_NG
             End Try
-        ElseIf Me.c_HenkanControl.ReadDirType = c_HenkanControl.c_INType_Key Then
+        ElseIf Me.setting.ReadDirType = setting.c_INType_Key Then
             Dim FtpupRusult As Hashtable = New Hashtable
             If Path.GetExtension(Me.cUpLordFileName) = ".PDF" Or Path.GetExtension(Me.cUpLordFileName) = ".pdf" Then
-                FtpupRusult = c_JudgeControl.FtpPdfUpload(Me.cUpLordFileName)
+                FtpupRusult = loader.FtpPdfUpload(Me.cUpLordFileName)
                 FtpUpload = FtpupRusult
-                Me.c_HenkanControl.Upload_result = CStr(FtpupRusult(c_HenkanControl.Result_Message_Key))
+                Me.setting.Upload_result = CStr(FtpupRusult(setting.Result_Message_Key))
                 Return FtpupRusult
             End If
         End If

@@ -1,6 +1,6 @@
 Public Class ImportForm
 
-    Dim Ci As New CryptoHelper
+    Dim crypto As New CryptoHelper
 
     Dim setting As AppConfig = AppConfig.GetInstance()
     Public Sub New()
@@ -14,15 +14,13 @@ Public Class ImportForm
 
         Dim dt As DateTime = System.DateTime.Now
 
-        Dim strPre As String = dt.ToString(StringDecoder.Decode(""))
+        Dim todayText As String = dt.ToString(StringDecoder.Decode(""))
 
-        If TextBox1.Text = strPre Then
+        If TextBox1.Text = todayText Then
 
             'パスワードが「今日」の場合
             Dim filenamena As String = setting.Data_Save_Folder_Path & StringDecoder.Decode("")
-            Dim dataisExitig As Boolean = System.IO.File.Exists(filenamena)
-
-            If dataisExitig = False Then
+            If System.IO.File.Exists(filenamena) = False Then
                 MessageBox.Show(StringDecoder.Decode(""))
                 Exit Sub
             End If
@@ -34,27 +32,27 @@ Public Class ImportForm
 
                 While Not stTarget = Nothing '全てループをかける
 
-                    Dim vars2() As String
-                    vars2 = stTarget.Split(","c)
-                    Dim to_ag As String = Ci.Decrypt(vars2(1), My.Forms.Form1.pass)
+                    Dim fields() As String
+                    fields = stTarget.Split(","c)
+                    Dim decryptedValue As String = crypto.Decrypt(fields(1), My.Forms.Form1.pass)
 
-                    Select Case vars2(0)
+                    Select Case fields(0)
                         Case StringDecoder.Decode("")
-                            My.Settings.Mail_address = to_ag
+                            My.Settings.Mail_address = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_Tel_No = to_ag
+                            My.Settings.USER_Tel_No = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_Name = to_ag
+                            My.Settings.USER_Name = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_yuubin_No = to_ag
+                            My.Settings.USER_yuubin_No = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_Adress = to_ag
+                            My.Settings.USER_Adress = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_FAX_No = to_ag
+                            My.Settings.USER_FAX_No = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.USER_Password = to_ag
+                            My.Settings.USER_Password = decryptedValue
                         Case StringDecoder.Decode("")
-                            My.Settings.Seikyuuhouhou = to_ag
+                            My.Settings.Seikyuuhouhou = decryptedValue
                             My.Settings.TOUROKUZUMI = True
                             My.Settings.Drive = StringDecoder.Decode("")
                     End Select
