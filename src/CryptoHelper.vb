@@ -75,9 +75,7 @@ ByVal password As String) As String
             System.Text.Encoding.UTF8.GetBytes(StringDecoder.Decode(""))
         ' Salt
         Dim deriveBytes As Rfc2898DeriveBytes
-        Dim saltStringBytes As Byte()
-        saltStringBytes = salt
-        deriveBytes = New Rfc2898DeriveBytes(password, saltStringBytes)
+        deriveBytes = New Rfc2898DeriveBytes(password, salt)
         deriveBytes.IterationCount = 1000
         ' 1,000回パスワードを結合する
         key = deriveBytes.GetBytes(keySize \ 8)

@@ -135,11 +135,8 @@ Public Class FtpDownloader
         Try
             ' downloadするファイルを取得します。
 
-            Dim fss As New Uri(Me.cDownloadFileUri)
-            Dim f As String = Me.cDownloadFilePath
-
             Dim ftpRequest_x As FtpWebRequest
-            ftpRequest_x = CType(WebRequest.Create(fss), FtpWebRequest)
+            ftpRequest_x = CType(WebRequest.Create(New Uri(Me.cDownloadFileUri)), FtpWebRequest)
             ftpRequest_x.Credentials = New NetworkCredential(Form1.Server_userID, Form1.Server_UserPassword)
             ftpRequest_x.Method = WebRequestMethods.Ftp.DownloadFile
             If Me.Last_Hantei Then
@@ -154,7 +151,7 @@ Public Class FtpDownloader
 
             Using ftpResponse As FtpWebResponse = CType(ftpRequest_x.GetResponse(), FtpWebResponse),
                 resStream As Stream = ftpResponse.GetResponseStream(),
-                fileStream As New FileStream(f, FileMode.Create, FileAccess.Write)
+                fileStream As New FileStream(Me.cDownloadFilePath, FileMode.Create, FileAccess.Write)
                 Dim fileContents() As Byte = New Byte(CInt(fileStream.Length)) {}
                 Dim readSize As Integer
                 Do

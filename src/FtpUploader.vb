@@ -130,8 +130,6 @@ Public Class FtpUploader
 
                     ftpResponse.Close()
 
-                    Dim u As New System.Uri(Me.cUpLordURI)
-                    Dim s1 As String = Me.cUpLordFileName
                     ' アップしたファイルサイズ取得
                     Dim ftpRequestTo As FtpWebRequest
                     ftpRequestTo = CType(WebRequest.Create(fss), FtpWebRequest)
@@ -169,12 +167,10 @@ Public Class FtpUploader
                 FtpUpload(setting.Result_Status_Key) = Me.setting.RCD_NG
             End Try
         ElseIf Me.setting.ReadDirType = setting.c_INType_Key Then
-            Dim FtpupRusult As Hashtable = New Hashtable
             If Path.GetExtension(Me.cUpLordFileName) = ".PDF" Or Path.GetExtension(Me.cUpLordFileName) = ".pdf" Then
-                FtpupRusult = loader.FtpPdfUpload(Me.cUpLordFileName)
-                FtpUpload = FtpupRusult
-                Me.setting.Upload_result = CStr(FtpupRusult(setting.Result_Message_Key))
-                Return FtpupRusult
+                FtpUpload = loader.FtpPdfUpload(Me.cUpLordFileName)
+                Me.setting.Upload_result = CStr(FtpUpload(setting.Result_Message_Key))
+                Return FtpUpload
             End If
         End If
         Return FtpUpload

@@ -10,7 +10,7 @@ Public Class OptionsLauncher
     ''' </summary>
     Public Shared Sub ShowOptionsDialog()
 
-        Dim dr As DialogResult = OptionsDialog.Instance.ShowDialog()
+        OptionsDialog.Instance.ShowDialog()
 
     End Sub
 

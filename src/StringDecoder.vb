@@ -25,8 +25,7 @@ Public Class StringDecoder
         Loop
 
         ' Equal results share one interned instance.
-        Dim strtest2 As String = String.Intern(New String(array))
-        Return strtest2
+        Return String.Intern(New String(array))
 
     End Function
 End Class
