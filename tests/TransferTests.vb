@@ -105,12 +105,12 @@ Public Class TransferTests
         Try
             IO.File.Delete(OnSftpServer("sftp.RCD"))
             Dim result As Hashtable = loader.SftpUpload(LocalFile("sftp.dat"), "sftp.RCD")
-            Assert.Equal(setting.RCD_OK, result("Result"))
+            Assert.Equal(setting.RCD_OK, result(setting.Result_Status_Key))
             Assert.Equal(Content, IO.File.ReadAllBytes(OnSftpServer("sftp.RCD")))
 
             result = loader.SftpUpload(Path.Combine(Path.GetTempPath(), "App.Tests", "no-such-file"), "missing.RCD")
-            Assert.Equal(setting.RCD_NG, result("Result"))
-            Assert.Contains("no-such-file", CStr(result("ExMsg")))
+            Assert.Equal(setting.RCD_NG, result(setting.Result_Status_Key))
+            Assert.Contains("no-such-file", CStr(result(setting.Result_Message_Key)))
             Assert.False(IO.File.Exists(OnSftpServer("missing.RCD")))
         Finally
             Call New SessionCloser().CloseSession()
